@@ -1,0 +1,76 @@
+using DorleRix;
+using ElnoLix;
+using Autodesk.AutoCAD.ApplicationServices;
+using System;
+using System.Runtime.CompilerServices;
+
+namespace NET_COM
+{
+    internal sealed partial class md_Main
+    {
+        public static DorleRix.FENROTOR_ComServer ActiveXCOM;
+        public static ElnoLix.ZActiveX ZActiveX;
+        public static object ACAD;
+        public static Document ThisDrawing;
+
+        /// <summary>
+        /// The COM server is created once, when md_Main is first touched, so a failure to create it
+        /// surfaces as a type initializer exception on first use.
+        /// </summary>
+        static md_Main()
+        {
+            System.Type comType = System.Type.GetTypeFromCLSID(new Guid("E0825009-08FB-469E-A0B1-CEFC5AD15E71"));
+            ActiveXCOM = (DorleRix.FENROTOR_ComServer)System.Activator.CreateInstance(comType);
+        }
+
+        public static void Begin()
+        {
+            // Begin runs only once per session; later calls leave the existing handles and event
+            // subscriptions as they are.
+            if (ACAD == null)
+            {
+                ACAD = Application.AcadApplication;
+                // Passed by reference because the COM signature declares both arguments as in/out.
+                short loadingType = 2;
+                ((DorleRix._FENROTOR_ComServer)ActiveXCOM).SetAcad(ref ACAD, ref loadingType);
+                // Valid only after SetAcad, since the server is handed the application first.
+                ZActiveX = (ElnoLix.ZActiveX)ActiveXCOM.ZActiveX;
+                ThisDrawing = Application.DocumentManager.MdiActiveDocument;
+
+                // Set event triggers
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.BeginQuit += appBeginQuit;
+                // The close handler is attached to the first active drawing only; later
+                // activations update ThisDrawing without subscribing it.
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated += docColDocAct;
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.EnterModal += appEnterModal;
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.LeaveModal += appLeaveModal;
+
+                // Set ThisDawing Events
+                ThisDrawing.BeginDocumentClose += docBeginDocClose;
+            }
+        }
+
+        private static void appEnterModal(object sender, System.EventArgs e)
+        {
+            ZActiveX.RaiseEventEnterModal();
+        }
+
+        private static void appLeaveModal(object sender, System.EventArgs e)
+        {
+            ZActiveX.RaiseEventLeaveModal();
+        }
+
+        private static void docColDocAct(object senderObj, DocumentCollectionEventArgs docColDocActEvtArgs)
+        {
+            // Refreshes the cached drawing before notifying, so the component sees the newly
+            // active one.
+            ThisDrawing = Application.DocumentManager.MdiActiveDocument;
+            ZActiveX.RaiseEventThisDrawingActivate();
+        }
+
+        private static void docBeginDocClose(object senderObj, DocumentBeginCloseEventArgs docBegClsEvtArgs)
+        {
+            ZActiveX.RaiseEventThisDrawingBeginClose();
+        }
+    }
+}
