@@ -220,4 +220,38 @@ namespace ElnoLix
     [ComVisible(false)]
     public delegate void __ZActiveX_AcadWindowChangedEventHandler([In] [Out] ref short WindowState);
 
+    [ComImport]
+    [Guid("4F4692A7-C110-427C-9791-F8D93D3EFEFE")]
+    [CoClass(typeof(ZActiveXClass))]
+    public interface ZActiveX : _ZActiveX, __ZActiveX_Event
+    {
+    }
+
+    [ComImport]
+    [Guid("44C5A3EB-24B4-4598-A22F-DC1AE79AE11E")]
+    [CoClass(typeof(ZActiveX_EXEClass))]
+    public interface ZActiveX_EXE : _ZActiveX_EXE
+    {
+    }
+
+    /// <summary>
+    /// The .NET face of the __ZActiveX source interface: adding or removing a handler here goes to
+    /// the add_/remove_ methods of __ZActiveX_EventProvider.
+    /// </summary>
+    [ComEventInterface(typeof(__ZActiveX), typeof(__ZActiveX_EventProvider))]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
+    public interface __ZActiveX_Event
+    {
+        event __ZActiveX_ObjectModifiedEventHandler ObjectModified;
+        event __ZActiveX_ObjectBeginCloseEventHandler ObjectBeginClose;
+        event __ZActiveX_ThisDrawingActivateEventHandler ThisDrawingActivate;
+        event __ZActiveX_ThisDrawingSelectionChangedEventHandler ThisDrawingSelectionChanged;
+        event __ZActiveX_ThisDrawingBeginCloseEventHandler ThisDrawingBeginClose;
+        event __ZActiveX_BeginCloseEventHandler BeginClose;
+        event __ZActiveX_EnterModalEventHandler EnterModal;
+        event __ZActiveX_LeaveModalEventHandler LeaveModal;
+        event __ZActiveX_TerminateEventHandler Terminate;
+        event __ZActiveX_AcadWindowChangedEventHandler AcadWindowChanged;
+    }
 }

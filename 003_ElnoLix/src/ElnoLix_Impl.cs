@@ -120,6 +120,36 @@ namespace ElnoLix {
         [System.Runtime.InteropServices.DispIdAttribute(1610809368)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void RaiseEventThisDrawingBeginClose();
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_ObjectModifiedEventHandler ObjectModified;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_ObjectBeginCloseEventHandler ObjectBeginClose;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_ThisDrawingActivateEventHandler ThisDrawingActivate;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_ThisDrawingSelectionChangedEventHandler ThisDrawingSelectionChanged;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_ThisDrawingBeginCloseEventHandler ThisDrawingBeginClose;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_BeginCloseEventHandler BeginClose;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_EnterModalEventHandler EnterModal;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_LeaveModalEventHandler LeaveModal;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_TerminateEventHandler Terminate;
+        
+        [method: System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        public virtual extern event __ZActiveX_AcadWindowChangedEventHandler AcadWindowChanged;
     }
     
     /// <summary>

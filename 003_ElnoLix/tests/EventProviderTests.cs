@@ -1,0 +1,34 @@
+using System.Collections.Generic;
+using ActiveXServers;
+using Xunit;
+
+namespace ElnoLix.Tests
+{
+    public class EventProviderTests
+    {
+        private readonly List<string> received = new List<string>();
+
+        [Fact]
+        public void HandlersReceiveEventsUntilRemovedOrTheComponentCloses()
+        {
+            ZActiveX component = new ZActiveXComponent();
+            __ZActiveX_EnterModalEventHandler first = () => received.Add("first");
+            __ZActiveX_EnterModalEventHandler second = () => received.Add("second");
+            component.EnterModal += first;
+            component.EnterModal += second;
+
+            component.RaiseEventEnterModal();
+            Assert.Equal(new[] { "first", "second" }, received);
+
+            received.Clear();
+            component.EnterModal -= first;
+            component.RaiseEventEnterModal();
+            Assert.Equal(new[] { "second" }, received);
+
+            received.Clear();
+            component.Close7();
+            component.RaiseEventEnterModal();
+            Assert.Empty(received);
+        }
+    }
+}

@@ -1,0 +1,7 @@
+#!/bin/sh
+# Builds every part and runs every test under Mono.
+set -e
+cd "$(dirname "$0")"
+dotnet build NETCOM.slnx
+mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+  003_ElnoLix/tests/bin/Debug/net48/ElnoLix.Tests.dll
