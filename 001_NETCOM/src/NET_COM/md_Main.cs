@@ -72,5 +72,17 @@ namespace NET_COM
         {
             ZActiveX.RaiseEventThisDrawingBeginClose();
         }
+
+        private static void appBeginQuit(object senderObj, System.EventArgs appBQEvtArgs)
+        {
+            // Errors are ignored so that a failing Close7 still lets the remaining references be
+            // cleared.
+            try { ActiveXCOM.Close7(); } catch { }
+            try { ZActiveX.Close7(); } catch { }
+            ZActiveX = null;
+            ActiveXCOM = null;
+            ACAD = null;
+            ThisDrawing = null;
+        }
     }
 }
