@@ -30,5 +30,22 @@ namespace ElnoLix.Tests
             component.RaiseEventEnterModal();
             Assert.Empty(received);
         }
+
+        [Fact]
+        public void ARemoveTakesOneSubscriptionOfTheSameHandlerAndKind()
+        {
+            ZActiveX component = new ZActiveXComponent();
+            __ZActiveX_EnterModalEventHandler twice = () => received.Add("twice");
+            __ZActiveX_LeaveModalEventHandler other = () => received.Add("other");
+            component.LeaveModal += other;
+            component.EnterModal += twice;
+            component.EnterModal += twice;
+
+            component.EnterModal -= () => received.Add("never added");
+            component.EnterModal -= twice;
+            component.RaiseEventEnterModal();
+            component.RaiseEventLeaveModal();
+            Assert.Equal(new[] { "twice", "other" }, received);
+        }
     }
 }
