@@ -42,9 +42,10 @@ namespace NET_COM
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated += new Autodesk.AutoCAD.ApplicationServices.DocumentCollectionEventHandler(docColDocAct);
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.EnterModal += new EventHandler(appEnterModal);
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.LeaveModal += new EventHandler(appLeaveModal);
-                // Only the drawing active at the first Begin gets this handler; later drawings are
-                // not subscribed.
-                ThisDrawing.BeginDocumentClose += new Autodesk.AutoCAD.ApplicationServices.DocumentBeginCloseEventHandler(docBeginDocClose);
+                // Drawings activated later are subscribed in docColDocAct; with no drawing open,
+                // the first one activated is.
+                if (ThisDrawing != null)
+                    ThisDrawing.BeginDocumentClose += new Autodesk.AutoCAD.ApplicationServices.DocumentBeginCloseEventHandler(docBeginDocClose);
             }
         }
 
@@ -62,6 +63,9 @@ namespace NET_COM
         {
             // ThisDrawing is refreshed before the component is told, so it sees the new drawing.
             ThisDrawing = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument;
+            // Removed first, so a drawing activated again keeps a single close handler.
+            ThisDrawing.BeginDocumentClose -= docBeginDocClose;
+            ThisDrawing.BeginDocumentClose += docBeginDocClose;
             ZActiveX.RaiseEventThisDrawingActivate();
         }
 

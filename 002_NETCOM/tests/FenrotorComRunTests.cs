@@ -47,7 +47,7 @@ namespace NET_COM.Tests
         public void AutoCADEventsReachTheComponent()
         {
             string[] said = TypeIntoAutoCAD("@FENROTOR_COM_RUN", "NEW Drawing2.dwg", "ALERT hello", "CLOSE", "CLOSE");
-            Assert.Equal(new[] { "ThisDrawingActivate", "EnterModal", "LeaveModal", "ThisDrawingActivate", "ThisDrawingBeginClose" }, said.Skip(2));
+            Assert.Equal(new[] { "ThisDrawingActivate", "EnterModal", "LeaveModal", "ThisDrawingBeginClose", "ThisDrawingActivate", "ThisDrawingBeginClose" }, said.Skip(2));
         }
 
         [Fact]

@@ -33,9 +33,9 @@ Module md_Main
 
       AddHandler Application.DocumentManager.DocumentActivated, AddressOf docColDocAct
 
-      ' Only the drawing active at first run is watched for closing; drawings opened later never
-      ' raise this.
-      AddHandler ThisDrawing.BeginDocumentClose, AddressOf docBeginDocClose
+      ' Drawings activated later are subscribed in docColDocAct; with no drawing open, the first
+      ' one activated is.
+      If ThisDrawing IsNot Nothing Then AddHandler ThisDrawing.BeginDocumentClose, AddressOf docBeginDocClose
     End If
 
   End Sub
@@ -45,6 +45,9 @@ Module md_Main
 
     ' Point ThisDrawing at the newly active drawing before the component is told.
     ThisDrawing = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
+    ' Removed first, so a drawing activated again keeps a single close handler.
+    RemoveHandler ThisDrawing.BeginDocumentClose, AddressOf docBeginDocClose
+    AddHandler ThisDrawing.BeginDocumentClose, AddressOf docBeginDocClose
     ZActiveX.RaiseEventThisDrawingActivate()
 
   End Sub

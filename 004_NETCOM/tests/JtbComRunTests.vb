@@ -36,7 +36,7 @@ Public Class JtbComRunTests
   <Fact>
   Public Sub AutoCADEventsReachTheComponent()
     Dim said As String() = TypeIntoAutoCAD("@JTB_COM_RUN", "NEW Drawing2.dwg", "CLOSE", "CLOSE")
-    Assert.Equal({"ThisDrawingActivate", "ThisDrawingActivate", "ThisDrawingBeginClose"}, said.Skip(2))
+    Assert.Equal({"ThisDrawingActivate", "ThisDrawingBeginClose", "ThisDrawingActivate", "ThisDrawingBeginClose"}, said.Skip(2))
   End Sub
 
   <Fact>

@@ -39,14 +39,15 @@ namespace NET_COM
 
                 // Set event triggers
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.BeginQuit += appBeginQuit;
-                // The close handler is attached to the first active drawing only; later
-                // activations update ThisDrawing without subscribing it.
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentActivated += docColDocAct;
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.EnterModal += appEnterModal;
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.LeaveModal += appLeaveModal;
 
                 // Set ThisDawing Events
-                ThisDrawing.BeginDocumentClose += docBeginDocClose;
+                // Drawings activated later are subscribed in docColDocAct; with no drawing open,
+                // the first one activated is.
+                if (ThisDrawing != null)
+                    ThisDrawing.BeginDocumentClose += docBeginDocClose;
             }
         }
 
@@ -65,6 +66,9 @@ namespace NET_COM
             // Refreshes the cached drawing before notifying, so the component sees the newly
             // active one.
             ThisDrawing = Application.DocumentManager.MdiActiveDocument;
+            // Removed first, so a drawing activated again keeps a single close handler.
+            ThisDrawing.BeginDocumentClose -= docBeginDocClose;
+            ThisDrawing.BeginDocumentClose += docBeginDocClose;
             ZActiveX.RaiseEventThisDrawingActivate();
         }
 
