@@ -27,12 +27,12 @@ namespace ElnoLix
         /// </summary>
         private void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             // The connection point is looked up by the IID of the control's outgoing event
-            // interface, held in these bytes.
-            global::System.Guid tmp2 = new global::System.Guid(new byte[] { 143, 42, 213, 17, 137, 145, 12, 71, 140, 164, 121, 13, 182, 187, 203, 18 }); // {11D52A8F-9189-470C-8CA4-790DB6BBCB12}
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-            this.m_ConnectionPoint = tmp;
+            // interface.
+            global::System.Guid iid = typeof(__ZActiveX).GUID;
+            m_ConnectionPointContainer.FindConnectionPoint(ref iid, out connectionPoint);
+            this.m_ConnectionPoint = connectionPoint;
             // Init runs only while m_ConnectionPoint is null. After the last remove, that is also
             // when the list is null, so no registered helper is dropped by this new list.
             m_aEventSinkHelpers = new global::System.Collections.ArrayList();
@@ -54,16 +54,16 @@ namespace ElnoLix
                 }
                 // Every handler gets its own sink and its own Advise call. Adding the same handler
                 // twice therefore advises twice and needs two removes.
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // Advise runs before the helper is stored. If it throws, nothing is added to the
                 // list, and the lock is still released in finally.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
+                m_ConnectionPoint.Advise(helper, out cookie);
                 // The cookie is the only way to Unadvise this sink later, so it is kept on the
                 // helper that goes into the list.
-                tmp.m_dwCookie = tmp2;
-                tmp.m_ObjectModifiedDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                helper.m_dwCookie = cookie;
+                helper.m_ObjectModifiedDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -82,34 +82,34 @@ namespace ElnoLix
                 if (m_aEventSinkHelpers != null)
                 {
                     // Count is taken before RemoveAt, so below it still includes the helper being
-                    // removed. With 3 helpers, tmp is 3 and 2 remain afterwards.
-                    int tmp = m_aEventSinkHelpers.Count;
+                    // removed. With 3 helpers, count is 3 and 2 remain afterwards.
+                    int count = m_aEventSinkHelpers.Count;
                     // The list mixes helpers of all event kinds. Helpers whose ObjectModified
                     // delegate is null belong to another kind and are skipped.
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Delegate equality compares target and method, so a new delegate built
                         // from the same object and method removes an earlier subscription. Only
                         // the first match is removed. A null or unknown handler matches nothing,
                         // and nothing changes.
-                        if (tmp3.m_ObjectModifiedDelegate != null && (bool)tmp3.m_ObjectModifiedDelegate.Equals(handler))
+                        if (helper.m_ObjectModifiedDelegate != null && helper.m_ObjectModifiedDelegate.Equals(handler))
                         {
                             // The loop ends right after RemoveAt, because later indices shift down
-                            // and tmp no longer equals Count.
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
+                            // and count no longer equals the list's Count.
+                            m_aEventSinkHelpers.RemoveAt(index);
                             // Unadvise uses the cookie saved when the handler was added, so only
                             // this sink stops getting events.
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             // More than one helper before removal means others, of any event kind,
                             // still use the connection point.
-                            if (tmp > 1)
+                            if (count > 1)
                             {
                                 break;
                             }
                             else
                             {
-                                // Here tmp was 1, so the list is now empty. The connection point
+                                // Here count was 1, so the list is now empty. The connection point
                                 // is released and both fields are nulled, so the next add runs
                                 // Init.
                                 global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -137,13 +137,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_ObjectBeginCloseDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ObjectBeginCloseDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -159,19 +159,19 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding an ObjectBeginClose delegate can match. Helpers of
                         // other kinds are passed over.
-                        if (tmp3.m_ObjectBeginCloseDelegate != null && (bool)tmp3.m_ObjectBeginCloseDelegate.Equals(handler))
+                        if (helper.m_ObjectBeginCloseDelegate != null && helper.m_ObjectBeginCloseDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             // The connection point is kept while helpers of any kind remain, not
                             // just ObjectBeginClose ones.
-                            if (tmp > 1)
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -202,13 +202,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_ThisDrawingActivateDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ThisDrawingActivateDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -224,17 +224,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a ThisDrawingActivate delegate can match. The first
                         // match is the one removed.
-                        if (tmp3.m_ThisDrawingActivateDelegate != null && (bool)tmp3.m_ThisDrawingActivateDelegate.Equals(handler))
+                        if (helper.m_ThisDrawingActivateDelegate != null && helper.m_ThisDrawingActivateDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -265,13 +265,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_ThisDrawingSelectionChangedDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ThisDrawingSelectionChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -287,17 +287,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a ThisDrawingSelectionChanged delegate can match.
                         // The first match is the one removed.
-                        if (tmp3.m_ThisDrawingSelectionChangedDelegate != null && (bool)tmp3.m_ThisDrawingSelectionChangedDelegate.Equals(handler))
+                        if (helper.m_ThisDrawingSelectionChangedDelegate != null && helper.m_ThisDrawingSelectionChangedDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -328,13 +328,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_ThisDrawingBeginCloseDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ThisDrawingBeginCloseDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -350,17 +350,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a ThisDrawingBeginClose delegate can match. The
                         // first match is the one removed.
-                        if (tmp3.m_ThisDrawingBeginCloseDelegate != null && (bool)tmp3.m_ThisDrawingBeginCloseDelegate.Equals(handler))
+                        if (helper.m_ThisDrawingBeginCloseDelegate != null && helper.m_ThisDrawingBeginCloseDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -391,13 +391,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_BeginCloseDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_BeginCloseDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -413,17 +413,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a BeginClose delegate can match. The first match is
                         // the one removed.
-                        if (tmp3.m_BeginCloseDelegate != null && (bool)tmp3.m_BeginCloseDelegate.Equals(handler))
+                        if (helper.m_BeginCloseDelegate != null && helper.m_BeginCloseDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -454,13 +454,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_EnterModalDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_EnterModalDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -476,17 +476,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding an EnterModal delegate can match. The first match
                         // is the one removed.
-                        if (tmp3.m_EnterModalDelegate != null && (bool)tmp3.m_EnterModalDelegate.Equals(handler))
+                        if (helper.m_EnterModalDelegate != null && helper.m_EnterModalDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -517,13 +517,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_LeaveModalDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_LeaveModalDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -539,17 +539,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a LeaveModal delegate can match. The first match is
                         // the one removed.
-                        if (tmp3.m_LeaveModalDelegate != null && (bool)tmp3.m_LeaveModalDelegate.Equals(handler))
+                        if (helper.m_LeaveModalDelegate != null && helper.m_LeaveModalDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -580,13 +580,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_TerminateDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_TerminateDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -602,17 +602,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding a Terminate delegate can match. The first match is
                         // the one removed.
-                        if (tmp3.m_TerminateDelegate != null && (bool)tmp3.m_TerminateDelegate.Equals(handler))
+                        if (helper.m_TerminateDelegate != null && helper.m_TerminateDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -643,13 +643,13 @@ namespace ElnoLix
                 {
                     Init();
                 }
-                __ZActiveX_SinkHelper tmp = new __ZActiveX_SinkHelper();
-                int tmp2 = 0;
+                __ZActiveX_SinkHelper helper = new __ZActiveX_SinkHelper();
+                int cookie = 0;
                 // One Advise and one stored cookie per handler, as in add_ObjectModified.
-                m_ConnectionPoint.Advise(tmp, out tmp2);
-                tmp.m_dwCookie = tmp2;
-                tmp.m_AcadWindowChangedDelegate = handler;
-                m_aEventSinkHelpers.Add(tmp);
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_AcadWindowChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -665,17 +665,17 @@ namespace ElnoLix
             {
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tmp = m_aEventSinkHelpers.Count;
-                    for (int tmp2 = 0;tmp2 < tmp; tmp2++)
+                    int count = m_aEventSinkHelpers.Count;
+                    for (int index = 0; index < count; index++)
                     {
-                        __ZActiveX_SinkHelper tmp3 = ((__ZActiveX_SinkHelper)(m_aEventSinkHelpers[tmp2]));
+                        __ZActiveX_SinkHelper helper = (__ZActiveX_SinkHelper)m_aEventSinkHelpers[index];
                         // Only helpers holding an AcadWindowChanged delegate can match. The first
                         // match is the one removed.
-                        if (tmp3.m_AcadWindowChangedDelegate != null && (bool)tmp3.m_AcadWindowChangedDelegate.Equals(handler))
+                        if (helper.m_AcadWindowChangedDelegate != null && helper.m_AcadWindowChangedDelegate.Equals(handler))
                         {
-                            m_aEventSinkHelpers.RemoveAt(tmp2);
-                            m_ConnectionPoint.Unadvise(tmp3.m_dwCookie);
-                            if (tmp > 1)
+                            m_aEventSinkHelpers.RemoveAt(index);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (count > 1)
                             {
                                 break;
                             }
@@ -703,7 +703,7 @@ namespace ElnoLix
         /// </summary>
         public __ZActiveX_EventProvider(object connectionPointContainerObject)
         {
-            this.m_ConnectionPointContainer = ((global::System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(connectionPointContainerObject));
+            this.m_ConnectionPointContainer = (global::System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)connectionPointContainerObject;
         }
         
         public void Dispose()

@@ -15,9 +15,9 @@ namespace ElnoLix
             {
                 if (m_ConnectionPoint != null)
                 {
-                    foreach (__ZActiveX_SinkHelper tmp in m_aEventSinkHelpers)
+                    foreach (__ZActiveX_SinkHelper helper in m_aEventSinkHelpers)
                     {
-                        m_ConnectionPoint.Unadvise(tmp.m_dwCookie);
+                        m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                     }
                     global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                 }
