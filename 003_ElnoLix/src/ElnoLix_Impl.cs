@@ -24,7 +24,7 @@ namespace ElnoLix {
         [System.Runtime.InteropServices.DispIdAttribute(1745027081)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.CompilerServices.SpecialName()]
-        public virtual extern void set_LoadingType([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref short p0);
+        public virtual extern void set_LoadingType([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OutAttribute()] ref short value);
         
         /// <summary>
         /// The application object is marshalled as IDispatch and the password as a BSTR; both are

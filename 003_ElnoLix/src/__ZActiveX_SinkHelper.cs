@@ -40,9 +40,9 @@ namespace ElnoLix {
         /// Both arguments are passed by reference, so a handler that assigns to them changes what
         /// goes back to the caller that raised the notification.
         /// </summary>
-        public void ObjectModified(ref object a, ref object b) {
+        public void ObjectModified(ref object AnyObject, ref object PropertyName) {
             if ((this.m_ObjectModifiedDelegate != null)) {
-                this.m_ObjectModifiedDelegate(ref a, ref b);
+                this.m_ObjectModifiedDelegate(ref AnyObject, ref PropertyName);
             }
         }
         
@@ -50,9 +50,9 @@ namespace ElnoLix {
         /// The description arrives by reference as well, so a handler can replace it before control
         /// returns.
         /// </summary>
-        public void ObjectBeginClose(ref object a, ref string b) {
+        public void ObjectBeginClose(ref object AnyObject, ref string Desc) {
             if ((this.m_ObjectBeginCloseDelegate != null)) {
-                this.m_ObjectBeginCloseDelegate(ref a, ref b);
+                this.m_ObjectBeginCloseDelegate(ref AnyObject, ref Desc);
             }
         }
         
@@ -101,9 +101,9 @@ namespace ElnoLix {
         /// <summary>
         /// The window state is a 16-bit value passed by reference; a handler may overwrite it.
         /// </summary>
-        public void AcadWindowChanged(ref short a) {
+        public void AcadWindowChanged(ref short WindowState) {
             if ((this.m_AcadWindowChangedDelegate != null)) {
-                this.m_AcadWindowChangedDelegate(ref a);
+                this.m_AcadWindowChangedDelegate(ref WindowState);
             }
         }
         
