@@ -32,7 +32,7 @@ namespace NET_COM
                 ACAD = Application.AcadApplication;
                 // Passed by reference because the COM signature declares both arguments as in/out.
                 short loadingType = 2;
-                ((DorleRix._FENROTOR_ComServer)ActiveXCOM).SetAcad(ref ACAD, ref loadingType);
+                ActiveXCOM.SetAcad(ref ACAD, ref loadingType);
                 // Valid only after SetAcad, since the server is handed the application first.
                 ZActiveX = (ElnoLix.ZActiveX)ActiveXCOM.ZActiveX;
                 ThisDrawing = Application.DocumentManager.MdiActiveDocument;
@@ -43,7 +43,7 @@ namespace NET_COM
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.EnterModal += appEnterModal;
                 Autodesk.AutoCAD.ApplicationServices.Core.Application.LeaveModal += appLeaveModal;
 
-                // Set ThisDawing Events
+                // Set ThisDrawing Events
                 // Drawings activated later are subscribed in docColDocAct; with no drawing open,
                 // the first one activated is.
                 if (ThisDrawing != null)
